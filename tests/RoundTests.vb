@@ -1,0 +1,142 @@
+Imports System.Reflection
+Imports Microsoft.VisualBasic.ApplicationServices
+
+Public Class RoundTests
+
+    <Fact>
+    Public Sub StartMakesForm1TheMainFormWithItsImages()
+        Dim app = GetType(Form1).Assembly.GetType("MelriZa.My.MyProject").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        app.GetType().GetMethod("OnCreateMainForm", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app, Nothing)
+        Dim main = GetType(WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app)
+        Dim g As New Game(Assert.IsType(Of Form1)(main))
+
+        Assert.Equal(New Size(819, 481), g.Form.ClientSize)
+        Assert.NotNull(g.Form.BackgroundImage)
+        For Each name In {"PictureBox1", "PictureBox2", "PictureBox3", "PictureBox4", "PictureBox5"}
+            Assert.NotNull(g.Control(name).Image)
+        Next
+        Assert.NotNull(g.Control("PictureBox2").InitialImage)
+        Assert.True(g.Control("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub StartBeginsARoundThatCyclesTheBlockAndMovesLiftAndCrates()
+        Dim g As New Game()
+        g.Start()
+        Assert.False(g.Control("Button1").Visible)
+        Assert.True(g.Control("PictureBox1").Visible And g.Control("PictureBox2").Visible And g.Control("Label1").Visible)
+
+        Dim types = "", image As Image = Nothing
+        For n = 1 To 15
+            g.Tick()
+            Assert.NotSame(image, g.Control("Label1").Image) ' each tick loads its type's image
+            image = g.Control("Label1").Image
+            types &= g.Block
+        Next
+        Assert.Equal("111222233334444", types)
+        Assert.Equal(429 - 15 * 15, g.Lift.Y)
+        Assert.Equal(35 + 15 * 20, g.Control("PictureBox4").Location.Y)
+        Assert.Equal(1 + 15 * 20, g.Control("PictureBox5").Location.Y)
+    End Sub
+
+    <Fact>
+    Public Sub WalkingMovesTenPixelsAndSteppingOffTheLiftFalls()
+        Dim g As New Game()
+        g.Start()
+        g.Key(Keys.R)
+        Assert.Equal(742, g.Player.X)
+        g.Key(Keys.L, 11)
+        Assert.Equal(642, g.Player.X) ' the eleventh L, left of the lift before boarding it, is ignored
+
+        g.BoardLift()
+        g.Key(Keys.L, 13)
+        Dim y = g.Player.Y
+        g.Tick()
+        Assert.Equal(y + 1, g.Player.Y)
+    End Sub
+
+    <Fact>
+    Public Sub JumpFromTheGroundLandsOnTheLiftAndRidesIt()
+        Dim g As New Game()
+        g.BoardLift()
+        Assert.Equal(New Point(634, g.Lift.Y - 101), g.Player)
+        g.Tick(2)
+        Assert.Equal(New Point(634, g.Lift.Y - 101), g.Player)
+    End Sub
+
+    <Fact>
+    Public Sub JumpFromTheLiftLandsOnTheBlock()
+        Dim g As New Game()
+        g.ReachBlock()
+        Assert.Equal(New Point(484, 100), g.Player)
+        g.Tick()
+        Assert.Equal(New Point(484, 100), g.Player)
+    End Sub
+
+    <Fact>
+    Public Sub BlockTwoDropsThePlayerAndFourTakesALifeEachTick()
+        Dim drop As New Game()
+        drop.ReachBlock("4")
+        Assert.Equal(New Point(484, 100), drop.Player)
+        drop.Tick(2)
+        Assert.Equal("2", drop.Block)
+        Assert.Equal(101, drop.Player.Y)
+
+        Dim lion As New Game()
+        lion.ReachBlock()
+        lion.TickUntil(Function() lion.Block = "4")
+        Assert.Equal(2S, lion.Field("Lives"))
+        lion.Tick()
+        Assert.Equal(1S, lion.Field("Lives"))
+        lion.Tick()
+        Assert.False(lion.Control("Timer1").Enabled)
+        Assert.True(lion.Control("Button1").Visible)
+    End Sub
+
+    <Fact>
+    Public Sub SpringArcsOntoTheFirstCrate()
+        Dim g As New Game()
+        g.ReachBlock()
+        g.Spring()
+        Dim crate As Point = g.Control("PictureBox4").Location
+        Assert.Equal(crate.X, g.Player.X)
+        g.Tick()
+        Assert.Equal(New Point(crate.X, crate.Y + 20 - 101), g.Player)
+    End Sub
+
+    <Fact>
+    Public Sub SecondCrateFinishesTheRoundAndStartResetsBothFigures()
+        Dim g As New Game()
+        g.ReachBlock()
+        g.Spring()
+        g.Tick()
+        g.Key(Keys.Space)
+        Dim crate As Point = g.Control("PictureBox5").Location
+        Assert.Equal(New Point(crate.X, crate.Y - 101), g.Player)
+
+        g.TickUntil(Function() Not g.Control("Timer1").Enabled)
+        Assert.True(g.Control("Timer2").Enabled)
+        Assert.True(g.Control("Button1").Visible)
+        g.Tick(40, "Timer2")
+        Assert.False(g.Control("Timer2").Enabled)
+
+        g.Start()
+        Assert.Equal(New Point(22, 184), g.Control("PictureBox1").Location)
+        Assert.Equal(New Point(732, 368), g.Player)
+    End Sub
+
+    <Fact>
+    Public Sub FallingPastTheBottomShowsChokeAndStartHidesIt()
+        Dim g As New Game()
+        g.BoardLift()
+        g.Key(Keys.R, 6)
+        g.TickUntil(Function() Not g.Control("Timer1").Enabled)
+        Assert.True(g.Choke.Visible)
+        Assert.True(g.Control("Button1").Visible)
+        Assert.False(g.Control("PictureBox2").Visible)
+
+        g.Start()
+        Assert.False(g.Choke.Visible)
+        Assert.True(g.Control("PictureBox2").Visible)
+    End Sub
+End Class
