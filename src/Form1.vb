@@ -195,6 +195,8 @@ Public Class Form1
         Timer2.Stop()
         Button1.Visible = False
         Button1.Enabled = False
+        ' Mono leaves the focus on the hidden Start button, where Space would press it again.
+        Me.Focus()
 
         Form2.Hide()
     End Sub

@@ -22,7 +22,9 @@ Public Class RoundTests
     <Fact>
     Public Sub StartBeginsARoundThatCyclesTheBlockAndMovesLiftAndCrates()
         Dim g As New Game()
+        g.Control("Button1").Focus() ' as a click on Start leaves it
         g.Start()
+        Assert.False(g.Control("Button1").Focused) ' else Space presses the hidden Start again
         Assert.False(g.Control("Button1").Visible)
         Assert.True(g.Control("PictureBox1").Visible And g.Control("PictureBox2").Visible And g.Control("Label1").Visible)
 
