@@ -585,7 +585,7 @@ Public Class Form1
             Dim X As Decimal = (Inc * i)
             Dim Y As Decimal = CalcJump(X)
 
-            Dim Loc As New Point(PictureBox2.Location.X - Inc, PictureBox2.Location.Y - Y)
+            Dim Loc As New Point(PictureBox2.Location.X - Inc, Begin - Y)
 
             PictureBox2.Location = Loc
 

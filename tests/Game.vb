@@ -113,7 +113,10 @@ Friend Class Game
         Spring()
         Tick()
         Key(Keys.Space)
+        Dim crate As Point = Control("PictureBox5").Location
+        Assert.Equal(New Point(crate.X, crate.Y - 101), Player)
         TickUntil(Function() Not Control("Timer1").Enabled)
+        Assert.True(Control("Timer2").Enabled)
         Tick(40, "Timer2")
     End Sub
 End Class

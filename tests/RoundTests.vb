@@ -99,9 +99,10 @@ Public Class RoundTests
     Public Sub SpringArcsOntoTheFirstCrate()
         Dim g As New Game()
         g.ReachBlock()
-        g.Spring()
+        Dim arc = g.Spring()
         Dim crate As Point = g.Control("PictureBox4").Location
-        Assert.Equal(crate.X, g.Player.X)
+        Assert.All(arc, Sub(y) Assert.True(y > -101, "the arc leaves the window")) ' heights are taken from Begin
+        Assert.Equal(crate, g.Player)
         g.Tick()
         Assert.Equal(New Point(crate.X, crate.Y + 20 - 101), g.Player)
     End Sub
@@ -109,18 +110,9 @@ Public Class RoundTests
     <Fact>
     Public Sub SecondCrateFinishesTheRoundAndStartResetsBothFigures()
         Dim g As New Game()
-        g.ReachBlock()
-        g.Spring()
-        g.Tick()
-        g.Key(Keys.Space)
-        Dim crate As Point = g.Control("PictureBox5").Location
-        Assert.Equal(New Point(crate.X, crate.Y - 101), g.Player)
-
-        g.TickUntil(Function() Not g.Control("Timer1").Enabled)
-        Assert.True(g.Control("Timer2").Enabled)
-        Assert.True(g.Control("Button1").Visible)
-        g.Tick(40, "Timer2")
+        g.FinishRound()
         Assert.False(g.Control("Timer2").Enabled)
+        Assert.True(g.Control("Button1").Visible)
 
         g.Start()
         Assert.Equal(New Point(22, 184), g.Control("PictureBox1").Location)
