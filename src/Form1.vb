@@ -180,6 +180,7 @@ Public Class Form1
         Passed1 = False
         Passed2 = False
         Passed3 = False
+        Second = False
         PictureBox2.Visible = True
         Label1.Visible = True
         Me.KeyPreview = True

@@ -120,6 +120,19 @@ Public Class RoundTests
     End Sub
 
     <Fact>
+    Public Sub StartAfterAFinishClearsTheSecondCrate()
+        Dim g As New Game()
+        g.FinishRound()
+        g.Start()
+        ' a Second left over from the finish holds a jump while the second crate is near
+        g.TickUntil(Function() Math.Abs(g.Control("PictureBox5").Location.Y - 368) < 60)
+        g.Key(Keys.L, 9)
+        g.Key(Keys.Space)
+        g.Tick()
+        Assert.Equal(340, g.Player.Y)
+    End Sub
+
+    <Fact>
     Public Sub FallingPastTheBottomShowsChokeAndStartHidesIt()
         Dim g As New Game()
         g.BoardLift()
