@@ -38,10 +38,15 @@ Friend Class Game
         End Get
     End Property
 
+    ''' <summary>The program's My.Application or My.Forms.</summary>
+    Public Shared Function My(name As String) As Object
+        Return GetType(Form1).Assembly.GetType("MelriZa.My.MyProject").GetProperty(name, BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+    End Function
+
     ''' <summary>The Choke! window: My.Forms' Form2, which Dead shows.</summary>
     Public ReadOnly Property Choke As Form
         Get
-            Dim forms = GetType(Form1).Assembly.GetType("MelriZa.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+            Dim forms = My("Forms")
             Return forms.GetType().GetProperty("Form2").GetValue(forms)
         End Get
     End Property

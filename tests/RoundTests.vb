@@ -5,7 +5,7 @@ Public Class RoundTests
 
     <Fact>
     Public Sub StartMakesForm1TheMainFormWithItsImages()
-        Dim app = GetType(Form1).Assembly.GetType("MelriZa.My.MyProject").GetProperty("Application", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim app = Game.My("Application")
         app.GetType().GetMethod("OnCreateMainForm", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app, Nothing)
         Dim main = GetType(WindowsFormsApplicationBase).GetProperty("MainForm", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(app)
         Dim g As New Game(Assert.IsType(Of Form1)(main))
