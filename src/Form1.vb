@@ -32,7 +32,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Jump phase fed to Jumper. Space sets its start value and each Timer1 tick lowers it by
-    ''' JList.
+    ''' JList, or raises it while facing backward.
     ''' </summary>
     Public inJ As Int16
 
@@ -83,6 +83,7 @@ Public Class Form1
                         If (a > 5 Or (PictureBox2.Location.Y + PictureBox2.Height) = PictureBox3.Location.Y) Then
                             Jumped = False
                             InJump = False
+                            c = 0
                         End If
                         Return c
                     End If
@@ -404,7 +405,7 @@ Public Class Form1
                     Dim gap As Int16 = PictureBox2.Location.X - PictureBox4.Location.X
 
                 End If
-                inJ -= JList
+                If Forward Then inJ -= JList Else inJ += JList
                 Dim alist As Int16
                 If Not Passed1 Then
                     alist = JList - 2

@@ -55,6 +55,11 @@ Friend Class Game
         Control("Button1").PerformClick()
     End Sub
 
+    ''' <summary>The Reverse Dir button's click, which the program keeps hidden.</summary>
+    Public Sub Reverse()
+        Handler("Button2_Click", EventArgs.Empty)
+    End Sub
+
     Public Sub Key(code As Keys, Optional times As Integer = 1)
         For n = 1 To times
             Handler("Form1_KeyDown", New KeyEventArgs(code))

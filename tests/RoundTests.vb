@@ -67,6 +67,19 @@ Public Class RoundTests
     End Sub
 
     <Fact>
+    Public Sub JumpFacingBackRisesAndLandsOnTheGround()
+        Dim g As New Game()
+        g.Start()
+        g.Reverse()
+        g.Key(Keys.Space)
+        g.Tick()
+        Assert.Equal(368 - 28, g.Player.Y)
+        g.Tick(3)
+        Assert.Equal(368, g.Player.Y)
+        Assert.False(g.Field("Jumped"))
+    End Sub
+
+    <Fact>
     Public Sub JumpFromTheLiftLandsOnTheBlock()
         Dim g As New Game()
         g.ReachBlock()
