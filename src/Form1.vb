@@ -32,7 +32,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Jump phase fed to Jumper. Space sets its start value and each Timer1 tick lowers it by
-    ''' JList, or raises it while facing backward.
+    ''' JStep, or raises it while facing backward.
     ''' </summary>
     Public inJ As Int16
 
@@ -356,25 +356,25 @@ Public Class Form1
             End If
 
             If Jumped = True And OnTop2 = False Then
-                Dim JList As Int16
+                Dim JStep As Int16
                 If Not Passed1 Then
-                    JList = 4
+                    JStep = 4
                 ElseIf Passed2 And Passed3 = False Then
                     If InJump = False Then
                         ' A jump off Label1 depends on its current type. "3" launches the spring
                         ' arc to the crates and ends this tick.
                         Select Case Label1.Text
                             Case "1"
-                                JList = 4
+                                JStep = 4
                                 inJ = 12
                                 InJump = True
                             Case "2"
-                                ' JList stays 0 here, so inJ does not advance this tick.
+                                ' JStep stays 0 here, so inJ does not advance this tick.
                                 Lives += 1
                             Case "3"
                                 If (PictureBox2.Location.Y + PictureBox2.Height) > (Label1.Location.Y - 25) And Passed3 = False Then
 
-                                    JList = 8
+                                    JStep = 8
                                     Passed3 = True
 
                                     Timer1.Stop()
@@ -388,7 +388,7 @@ Public Class Form1
                                     Return
                                 End If
                             Case "4"
-                                JList = 4
+                                JStep = 4
                                 InJump = True
                                 inJ = 12
                                 If Lives = 0 Then
@@ -396,22 +396,22 @@ Public Class Form1
                                     Falling = True
                                 End If
                         End Select
-                    Else : JList = 4
+                    Else : JStep = 4
                     End If
 
                 ElseIf Passed3 = False Then
-                    JList = 8
+                    JStep = 8
                 ElseIf Passed3 = True Then
                     Dim gap As Int16 = PictureBox2.Location.X - PictureBox4.Location.X
 
                 End If
-                If Forward Then inJ -= JList Else inJ += JList
-                Dim alist As Int16
+                If Forward Then inJ -= JStep Else inJ += JStep
+                Dim XStep As Int16
                 If Not Passed1 Then
-                    alist = JList - 2
+                    XStep = JStep - 2
                 ElseIf Passed2 And Passed3 = False Then
-                    alist = JList - 1
-                Else : alist = JList - 3
+                    XStep = JStep - 1
+                Else : XStep = JStep - 3
                 End If
                 If Forward = True Then
                     If Second And Math.Abs(PictureBox2.Location.Y - PictureBox5.Location.Y) < 100 Then
@@ -419,7 +419,7 @@ Public Class Form1
                         Return
                     Else
 
-                        Dim Loc As New Point(PictureBox2.Location.X - alist, Begin - Jumper(inJ))
+                        Dim Loc As New Point(PictureBox2.Location.X - XStep, Begin - Jumper(inJ))
 
                         If (PictureBox2.Location.Y + PictureBox2.Height) = Label1.Location.Y Then
                             If Passed2 And Passed3 = False Then
@@ -441,10 +441,10 @@ Public Class Form1
                     End If
                 Else
                     If Passed3 = True Then
-                        alist = -PictureBox5.Width
+                        XStep = -PictureBox5.Width
                         Jumped = False
                     End If
-                    Dim Loc As New Point(PictureBox2.Location.X + alist, Begin - Jumper(inJ))
+                    Dim Loc As New Point(PictureBox2.Location.X + XStep, Begin - Jumper(inJ))
 
                     PictureBox2.Location = Loc
                     PictureBox2.BringToFront()
