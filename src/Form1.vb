@@ -296,9 +296,9 @@ Public Class Form1
 
             If (PictureBox2.Location.X > PictureBox3.Location.X) And (PictureBox2.Location.X < (PictureBox3.Location.X + 100)) Then
 
-                ' 101 is PictureBox2's height. The character lands only if its feet come within 20
-                ' px of the lift top while jumping.
-                If Math.Abs((PictureBox2.Location.Y + 101) - PictureBox3.Location.Y) < 20 And Jumped = True Then
+                ' The character lands only if its feet come within 20 px of the lift top while
+                ' jumping.
+                If Math.Abs((PictureBox2.Location.Y + PictureBox2.Height) - PictureBox3.Location.Y) < 20 And Jumped = True Then
 
                     Dim a As New Point(PictureBox2.Location.X, PictureBox3.Location.Y - PictureBox2.Height)
                     PictureBox2.Location = a
@@ -308,7 +308,7 @@ Public Class Form1
                     OnTop = True
                 ElseIf Jumped = False And Passed1 = True Then
 
-                    Dim a As New Point(PictureBox2.Location.X, PictureBox3.Location.Y - 101)
+                    Dim a As New Point(PictureBox2.Location.X, PictureBox3.Location.Y - PictureBox2.Height)
 
 
                     PictureBox2.Location = a
@@ -316,7 +316,7 @@ Public Class Form1
 
                 End If
             ElseIf Passed1 = True And PictureBox2.Location.X > PictureBox3.Location.X - 64 Then
-                Dim a As New Point(PictureBox2.Location.X, PictureBox3.Location.Y - 101)
+                Dim a As New Point(PictureBox2.Location.X, PictureBox3.Location.Y - PictureBox2.Height)
                 PictureBox2.Location = a
             End If
 
