@@ -47,8 +47,7 @@ Public Class Form1
             Dead()
             Falling = False
         Else
-            Dim d As Int16 = Math.Floor(b ^ 2)
-            Return d
+            Return Math.Floor(b ^ 2)
         End If
 
     End Function
@@ -63,8 +62,7 @@ Public Class Form1
             If (Not Passed1) Or Passed2 Then
                 If Not Passed3 Then
                     If Forward Then
-                        Dim b As Int16 = a
-                        Dim c As Int16 = (-2 * Math.Floor(b ^ 2)) + 100
+                        Dim c As Int16 = (-2 * Math.Floor(a ^ 2)) + 100
                         ' And binds tighter than Or, so this reads as (not Passed2 and a < -7) or
                         ' feet level with the lift top.
                         If (Not Passed2) And a < -7 Or (PictureBox2.Location.Y + PictureBox2.Height) = PictureBox3.Location.Y Then
@@ -78,8 +76,7 @@ Public Class Form1
 
                         Return c
                     Else
-                        Dim b As Int16 = a
-                        Dim c As Int16 = (-2 * Math.Floor(b ^ 2)) + 100
+                        Dim c As Int16 = (-2 * Math.Floor(a ^ 2)) + 100
                         If (a > 5 Or (PictureBox2.Location.Y + PictureBox2.Height) = PictureBox3.Location.Y) Then
                             Jumped = False
                             InJump = False
@@ -93,10 +90,9 @@ Public Class Form1
 
             ElseIf Passed1 And Not Passed3 Then
                 If Forward Then
-                    Dim b As Int16 = a
                     ' A lift jump starts at inJ 40 with step 8, so a = 32 gives 84 and a = 0 gives
                     ' the peak of 100.
-                    Dim c As Int16 = (-1 * Math.Floor((b / 8) ^ 2)) + 100
+                    Dim c As Int16 = (-1 * Math.Floor((a / 8) ^ 2)) + 100
                     If (Not Passed1) And a < -40 Or (PictureBox2.Location.Y + PictureBox2.Height) = PictureBox3.Location.Y Then
                         Jumped = False
                         OnTop = True
@@ -124,15 +120,13 @@ Public Class Form1
 
                             Dim d2 As New Point(PictureBox5.Location.X, PictureBox5.Location.Y)
                             PictureBox2.Location = d2
-                            Dim c = PictureBox4.Location.Y - PictureBox5.Location.Y
                             Jumped = False
 
                         ElseIf PictureBox2.Location.X = PictureBox5.Location.X Then
 
                         End If
                     Else
-                        Dim b As Int16 = a
-                        Dim c As Int16 = (-1 * Math.Floor((b / 2) ^ 2)) + 100
+                        Dim c As Int16 = (-1 * Math.Floor((a / 2) ^ 2)) + 100
 
 
                         If (a > 5 Or (PictureBox2.Location.Y + PictureBox2.Height) = PictureBox3.Location.Y) Then
@@ -402,8 +396,6 @@ Public Class Form1
                 ElseIf Passed3 = False Then
                     JStep = 8
                 ElseIf Passed3 = True Then
-                    Dim gap As Int16 = PictureBox2.Location.X - PictureBox4.Location.X
-
                 End If
                 If Forward Then inJ -= JStep Else inJ += JStep
                 Dim XStep As Int16
