@@ -395,7 +395,6 @@ Public Class Form1
 
                 ElseIf Passed3 = False Then
                     JStep = 8
-                ElseIf Passed3 = True Then
                 End If
                 If Forward Then inJ -= JStep Else inJ += JStep
                 Dim XStep As Int16
